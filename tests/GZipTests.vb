@@ -6,8 +6,8 @@ Public Class GZipTests
         End Using
     End Sub
 
-    Private Shared Function PngBytes(width As Integer, height As Integer) As Byte()
-        Using bmp As New Bitmap(width, height), ms As New MemoryStream()
+    Private Shared Function PngBytes(size As Size) As Byte()
+        Using bmp As New Bitmap(size.Width, size.Height), ms As New MemoryStream()
             bmp.Save(ms, Imaging.ImageFormat.Png)
             Return ms.ToArray()
         End Using
@@ -15,11 +15,11 @@ Public Class GZipTests
 
     <Fact>
     Public Sub WindowListsGZippedImagesAndShowsTheSelectedOne()
-        Dim folder As String = Application.StartupPath
-        Dim files As String() = {Path.Combine(folder, "wide.png.gz"), Path.Combine(folder, "tall.png.gz")}
         Dim sizes As New Dictionary(Of String, Size) From {{"wide.png", New Size(40, 20)}, {"tall.png", New Size(10, 30)}}
-        WriteGZip(files(0), PngBytes(40, 20))
-        WriteGZip(files(1), PngBytes(10, 30))
+        Dim gzFile = Function(name As String) Path.Combine(Application.StartupPath, name & ".gz")
+        For Each name As String In sizes.Keys
+            WriteGZip(gzFile(name), PngBytes(sizes(name)))
+        Next
         Try
             Using form As New frmMain()
                 form.Show()
@@ -32,7 +32,9 @@ Public Class GZipTests
                 Next
             End Using
         Finally
-            Array.ForEach(files, AddressOf File.Delete)
+            For Each name As String In sizes.Keys
+                File.Delete(gzFile(name))
+            Next
         End Try
 
         Using form As New frmMain()
