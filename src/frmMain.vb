@@ -33,6 +33,7 @@ Public Class frmMain
 
         If PictureBox.BackgroundImage Is Nothing = False Then
             PictureBox.BackgroundImage.Dispose()
+            PictureBox.BackgroundImage = Nothing
         End If
 
         If lstFile.SelectedIndex >= 0 Then

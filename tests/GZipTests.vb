@@ -30,6 +30,11 @@ Public Class GZipTests
                     list.SelectedIndex = i
                     Assert.Equal(sizes(list.SelectedItem.ToString()), split.Panel2.BackgroundImage.Size)
                 Next
+                File.Delete(gzFile(list.Items(1).ToString()))
+                Assert.Throws(Of FileNotFoundException)(Sub() list.SelectedIndex = 1)
+                Using bmp As New Bitmap(50, 50)
+                    split.Panel2.DrawToBitmap(bmp, New Rectangle(0, 0, 50, 50))
+                End Using
             End Using
         Finally
             For Each name As String In sizes.Keys
