@@ -48,7 +48,12 @@ Public NotInheritable Class GZipHelper
     Public Shared Function DecompressImage(sourcefile As String) As Image
         Using fs As New FileStream(sourcefile, FileMode.Open, FileAccess.Read)
             Using gz As New GZipStream(fs, CompressionMode.Decompress)
-                Return Image.FromStream(gz)
+                ' An image reads its stream for as long as it lives, so it gets a seekable copy that
+                ' stays open.
+                Dim ms As New MemoryStream()
+                gz.CopyTo(ms)
+                ms.Position = 0
+                Return Image.FromStream(ms)
             End Using
         End Using
     End Function
