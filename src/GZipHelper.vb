@@ -1,5 +1,4 @@
 Imports System.IO
-Imports System.Drawing.Imaging
 Imports System.IO.Compression
 
 Public NotInheritable Class GZipHelper

@@ -1,4 +1,3 @@
-Imports System.Drawing.Imaging
 Imports System.IO
 
 Public Class frmMain 
