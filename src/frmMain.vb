@@ -19,7 +19,7 @@ Public Class frmMain
         StartupPath = Application.StartupPath
         ' The selection handler joins folder, name and EXTENSION directly, so the folder must end
         ' in a separator.
-        If StartupPath.EndsWith(Path.DirectorySeparatorChar) = False Then
+        If Not StartupPath.EndsWith(Path.DirectorySeparatorChar) Then
             StartupPath += Path.DirectorySeparatorChar
         End If
 
@@ -30,7 +30,7 @@ Public Class frmMain
 
     Private Sub lstFile_SelectedIndexChanged(sender As Object, e As EventArgs) Handles lstFile.SelectedIndexChanged
 
-        If PictureBox.BackgroundImage Is Nothing = False Then
+        If PictureBox.BackgroundImage IsNot Nothing Then
             PictureBox.BackgroundImage.Dispose()
             PictureBox.BackgroundImage = Nothing
         End If
