@@ -4,7 +4,7 @@ Public Class frmMain
 
     Private Const EXTENSION As String = ".gz"
 
-    Private ReadOnly PictureBox As Control
+    Private ReadOnly ImagePanel As Control
     Private ReadOnly StartupPath As String
 
 #Region "Constructor"
@@ -14,7 +14,7 @@ Public Class frmMain
 
         ' Panel2 uses Zoom layout, so an image set as its background is scaled to fit and keeps
         ' its aspect ratio.
-        PictureBox = SplitContainer1.Panel2
+        ImagePanel = SplitContainer1.Panel2
 
         StartupPath = Application.StartupPath
         ' The selection handler joins folder, name and EXTENSION directly, so the folder must end
@@ -30,15 +30,15 @@ Public Class frmMain
 
     Private Sub lstFile_SelectedIndexChanged(sender As Object, e As EventArgs) Handles lstFile.SelectedIndexChanged
 
-        If PictureBox.BackgroundImage IsNot Nothing Then
-            PictureBox.BackgroundImage.Dispose()
-            PictureBox.BackgroundImage = Nothing
+        If ImagePanel.BackgroundImage IsNot Nothing Then
+            ImagePanel.BackgroundImage.Dispose()
+            ImagePanel.BackgroundImage = Nothing
         End If
 
         If lstFile.SelectedIndex >= 0 Then
-            PictureBox.BackgroundImage = GZipHelper.DecompressImage(StartupPath + lstFile.SelectedItem.ToString + EXTENSION)
+            ImagePanel.BackgroundImage = GZipHelper.DecompressImage(StartupPath + lstFile.SelectedItem.ToString + EXTENSION)
         Else
-            PictureBox.BackgroundImage = Nothing
+            ImagePanel.BackgroundImage = Nothing
         End If
 
     End Sub
