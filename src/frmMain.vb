@@ -37,8 +37,6 @@ Public Class frmMain
 
         If lstFile.SelectedIndex >= 0 Then
             ImagePanel.BackgroundImage = GZipHelper.DecompressImage(StartupPath + lstFile.SelectedItem.ToString + EXTENSION)
-        Else
-            ImagePanel.BackgroundImage = Nothing
         End If
 
     End Sub
